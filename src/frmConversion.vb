@@ -52,7 +52,7 @@ Public Class frmConversion
                 If Not dr.IsNull("p_ymd") AndAlso IsDate(dr("p_ymd")) Then
                     ymdValue = Format(CDate(dr("p_ymd")), "yyyy-MM-dd HH:mm:ss")
                 End If
-                If Not rtnDic.ContainsKey(versionValue) Then
+                If Not rtnDic.ContainsKey(UCase(versionValue)) Then
                     ' Keys are upper-cased to match the UCase lookup in VersionListLoad.
                     rtnDic.Add(UCase(versionValue), ymdValue)
                 End If
@@ -137,7 +137,7 @@ Public Class frmConversion
     Private Function ServerDBLoad() As Boolean
         svCon = New MySqlConnection
 
-        svCon.ConnectionString = " SERVER=203.0.113.10;PORT=3108;UID=root;PWD=<DB_PASSWORD>;DATABASE=cpm;ALLOW USER VARIABLES=TRUE;"
+        svCon.ConnectionString = ConfigurationManager.AppSettings("ServerDB")
 
         Try
             svCon.Open()
