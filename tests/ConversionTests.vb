@@ -103,13 +103,12 @@ Public Class ConversionTests
         Assert.Equal({"V00029999|True|True|2026-04-01 00:00:00|"}, Listed())
     End Sub
 
-    ' Points the setting ServerDB elsewhere, in the settings file that the program reads.
+    ' Points the setting ServerDB elsewhere in the settings that Mono has read for the program.
     Private Shared Sub SetServerDB(value As String)
-        Dim config = ConfigurationManager.OpenMappedExeConfiguration(New ExeConfigurationFileMap With {
-            .ExeConfigFilename = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile}, ConfigurationUserLevel.None)
+        Const Hidden = BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Instance
+        Dim system = GetType(ConfigurationManager).GetField("configSystem", Hidden).GetValue(Nothing)
+        Dim config As Configuration = system.GetType().GetProperty("Configuration", Hidden).GetValue(system)
         config.AppSettings.Settings("ServerDB").Value = value
-        config.Save()
-        ConfigurationManager.RefreshSection("appSettings")
     End Sub
 
     <Fact>
