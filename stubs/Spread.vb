@@ -326,14 +326,15 @@ Namespace FarPoint.Win.Spread
             Changed(True)
         End Sub
 
-        ' The height that the row's text needs: wrapped to the column's width where its TextCellType wraps.
+        ' The height that the row's text needs, wrapped to the width of each column whose TextCellType wraps.
         Public Function GetPreferredRowHeight(row As Integer) As Single
             Dim height As Single = 20
             For Each col In Columns.List
-                Dim wrap = TypeOf col.CellType Is CellType.TextCellType AndAlso col.CellType.WordWrap
-                Dim size = TextRenderer.MeasureText(Cells(row, col.Index).Value & "", Control.DefaultFont,
-                    New Size(col.Width - 6, 0), If(wrap, TextFormatFlags.WordBreak, TextFormatFlags.Default))
-                height = Math.Max(height, size.Height + 6)
+                If TypeOf col.CellType Is CellType.TextCellType AndAlso col.CellType.WordWrap Then
+                    Dim size = TextRenderer.MeasureText(Cells(row, col.Index).Value & "", Control.DefaultFont,
+                        New Size(col.Width - 6, 0), TextFormatFlags.WordBreak)
+                    height = Math.Max(height, size.Height + 6)
+                End If
             Next
             Return height
         End Function
@@ -386,13 +387,24 @@ Namespace FarPoint.Win.Spread
         Inherits Control
         Implements ISupportInitialize
 
-        Friend WithEvents Grid As New DataGridView With {.Dock = DockStyle.Fill, .VirtualMode = True, .ReadOnly = True,
+        Friend WithEvents Grid As New SheetGrid With {.Dock = DockStyle.Fill, .VirtualMode = True, .ReadOnly = True,
             .AllowUserToAddRows = False, .AllowUserToDeleteRows = False}
         Public ReadOnly Property Sheets As New List(Of SheetView)
         Public Property Skin As DefaultSpreadSkins
         Public Property HorizontalScrollBarPolicy As ScrollBarPolicy
         Public Event ButtonClicked(sender As Object, e As EditorNotifyEventArgs)
         Public Event CellClick(sender As Object, e As CellClickEventArgs)
+        ' The cell (column, row) where the left button went down.
+        Private pressed As Point
+
+        ' The grid under FpSpread. A right click leaves the selection and the active cell as they are.
+        Friend Class SheetGrid
+            Inherits DataGridView
+
+            Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+                If e.Button = MouseButtons.Left Then MyBase.OnMouseDown(e)
+            End Sub
+        End Class
 
         Public Sub New()
             Controls.Add(Grid)
@@ -452,10 +464,27 @@ Namespace FarPoint.Win.Spread
             Sheets(0).ActiveColumnIndex = Grid.CurrentCell.ColumnIndex
         End Sub
 
-        ' A left click ticks or clears an unlocked check box, or presses a button cell; every click is a CellClick.
-        ' Mono's grid reports a click on the column header only as a ColumnHeaderMouseClick.
+        Private Sub Grid_MouseDown(sender As Object, e As MouseEventArgs) Handles Grid.MouseDown
+            Dim hit = Grid.HitTest(e.X, e.Y)
+            pressed = New Point(hit.ColumnIndex, hit.RowIndex)
+        End Sub
+
+        ' Mono's grid selects no block when dragged over: a drag with the left button selects every cell between
+        ' the pressed cell and the one under the mouse.
+        Private Sub Grid_CellMouseMove(sender As Object, e As DataGridViewCellMouseEventArgs) Handles Grid.CellMouseMove
+            If e.Button <> MouseButtons.Left OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse pressed.Y < 0 Then Exit Sub
+            For r = 0 To Grid.RowCount - 1
+                For c = 0 To Grid.ColumnCount - 1
+                    Grid(c, r).Selected = (r - pressed.Y) * (r - e.RowIndex) <= 0 AndAlso (c - pressed.X) * (c - e.ColumnIndex) <= 0
+                Next
+            Next
+        End Sub
+
+        ' A left click, pressed and released on the same cell, ticks or clears an unlocked check box or presses a
+        ' button cell; every click is a CellClick. Mono's grid reports a click on the column header only as a
+        ' ColumnHeaderMouseClick.
         Private Sub Grid_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles Grid.CellMouseClick, Grid.ColumnHeaderMouseClick
-            If e.RowIndex >= 0 AndAlso e.Button = MouseButtons.Left Then
+            If e.RowIndex >= 0 AndAlso e.Button = MouseButtons.Left AndAlso pressed = New Point(e.ColumnIndex, e.RowIndex) Then
                 Dim col = Sheets(0).Columns.Get(e.ColumnIndex)
                 Dim cell = Sheets(0).Cells(e.RowIndex, e.ColumnIndex)
                 If TypeOf col.CellType Is CellType.CheckBoxCellType AndAlso Not col.Locked Then

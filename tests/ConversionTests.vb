@@ -59,11 +59,20 @@ Public Class ConversionTests
         Return Listed().Select(Function(l) l.Split("|"c)(part)).ToArray()
     End Function
 
-    ' A mouse click in the middle of a cell of the sheet's grid; row -1 is the column header.
+    ' Presses the mouse button on a cell of the sheet's grid, moves to another and releases it there, as a user
+    ' does; row -1 is the column header.
+    Private Sub Drag(button As MouseButtons, row As Integer, column As Integer, toRow As Integer, toColumn As Integer)
+        Dim at = Function(r As Integer, c As Integer)
+                     Dim cell = Grid().GetCellDisplayRectangle(c, r, False)
+                     Return New MouseEventArgs(button, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+                 End Function
+        For Each e In {("OnMouseDown", at(row, column)), ("OnMouseMove", at(toRow, toColumn)), ("OnMouseUp", at(toRow, toColumn)), ("OnMouseClick", at(toRow, toColumn))}
+            GetType(Control).GetMethod(e.Item1, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid(), {e.Item2})
+        Next
+    End Sub
+
     Private Sub Click(row As Integer, column As Integer, Optional button As MouseButtons = MouseButtons.Left)
-        Dim cell = Grid().GetCellDisplayRectangle(column, row, False)
-        Dim e As New MouseEventArgs(button, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
-        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid(), {e})
+        Drag(button, row, column, row, column)
     End Sub
 
     Private Function Grid() As DataGridView
@@ -182,17 +191,14 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub Job7_Menu_SetsTheBlockSelectionElseTheActiveRow()
+    Public Sub Job7_Menu_SetsTheDraggedBlockElseTheActiveRow()
         Open()
-        Click(1, 0, MouseButtons.Right)
+        Drag(MouseButtons.Left, 0, 0, 1, 0)
+        Click(1, 1, MouseButtons.Right)
         Assert.True(form.ctms.Visible)
-        form.ctms.Close()
-        Grid().CurrentCell = Grid()(0, 0)
-        Grid()(0, 1).Selected = True
         form.선택취소ToolStripMenuItem.PerformClick()
         Assert.Equal({"False", "False", "True"}, Listed(1))
-        Grid().ClearSelection()
-        Grid().CurrentCell = Grid()(0, 1)
+        Click(1, 1)
         form.선택ToolStripMenuItem.PerformClick()
         Assert.Equal({"False", "True", "True"}, Listed(1))
     End Sub
