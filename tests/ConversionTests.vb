@@ -11,6 +11,14 @@ Public Class ConversionTests
 
     Private Shared ReadOnly LocalDB As String = ConfigurationManager.AppSettings("LocalDB")
     Private ReadOnly form As New frmConversion
+    ' Every message box is closed as it comes up; this is the last one's text.
+    Private shown As String
+    Private WithEvents boxCloser As New Timer With {.Interval = 100, .Enabled = True}
+
+    Shared Sub New()
+        ' An error in a handler fails its test instead of waiting in an error dialog.
+        Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
+    End Sub
 
     Public Sub New()
         MySqlHelper.ExecuteNonQuery(LocalDB, "
@@ -34,7 +42,15 @@ Public Class ConversionTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        boxCloser.Dispose()
         If Not form.IsDisposed Then form.Close()
+    End Sub
+
+    Private Sub boxCloser_Tick(sender As Object, e As EventArgs) Handles boxCloser.Tick
+        Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+        If box Is Nothing Then Exit Sub
+        shown = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
+        box.Close()
     End Sub
 
     Private Sub Open()
@@ -79,22 +95,6 @@ Public Class ConversionTests
         Return form.sprConversion.Controls(0)
     End Function
 
-    ' Runs the action, closes the message box that it shows and returns the box's text.
-    Private Shared Function MsgOf(action As Action) As String
-        Dim text As String = Nothing
-        Using timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick, Sub()
-                                       Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
-                                       If box Is Nothing Then Exit Sub
-                                       text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
-                                       box.Close()
-                                   End Sub
-            timer.Start()
-            action()
-        End Using
-        Return text
-    End Function
-
     <Fact>
     Public Sub Job1_ListsVersionsFromV00020001_UnappliedOnesRedAndTicked()
         Open()
@@ -125,7 +125,8 @@ Public Class ConversionTests
         Dim server = ConfigurationManager.AppSettings("ServerDB")
         SetServerDB(server.Replace("PORT=3108", "PORT=1"))
         Try
-            Assert.Equal("서버연결에 실패했습니다.", MsgOf(AddressOf Open))
+            Open()
+            Assert.Equal("서버연결에 실패했습니다.", shown)
             Assert.True(form.IsDisposed)
         Finally
             SetServerDB(server)
@@ -161,14 +162,16 @@ Public Class ConversionTests
     Public Sub Job4_NothingTicked_ConvertsNothing()
         Open()
         Click(-1, 0)
-        Assert.Equal("변환할 버전을 선택해주세요.", MsgOf(AddressOf form.btnConversion.PerformClick))
+        form.btnConversion.PerformClick()
+        Assert.Equal("변환할 버전을 선택해주세요.", shown)
         Assert.Empty(Query("SELECT v FROM conv_log"))
     End Sub
 
     <Fact>
     Public Sub Job5_ConvButton_ConvertsThatVersionAlone()
         Open()
-        Assert.Equal("V00020003 버전으로 변환했습니다.", MsgOf(Sub() Click(2, 5)))
+        Click(2, 5)
+        Assert.Equal("V00020003 버전으로 변환했습니다.", shown)
         Assert.Equal({"V00020003a", "V00020003b"}, Query("SELECT v FROM conv_log ORDER BY n"))
         Assert.Equal({"12345678"}, Query("SELECT p_yoyangkiho FROM cpm.proupdate WHERE p_etc1 = 'V00020003'"))
     End Sub
@@ -177,7 +180,8 @@ Public Class ConversionTests
     Public Sub Job5_FailedConversion_RecordsNothingAndSaysWhy()
         MySqlHelper.ExecuteNonQuery(LocalDB, "UPDATE cpm.versionlist SET vl_conversion = 'INSERT INTO no_such_table VALUES (1)' WHERE vl_version = 'V00020003'")
         Open()
-        Assert.StartsWith("V00020003 버전 변환에 실패했습니다.", MsgOf(Sub() Click(2, 5)))
+        Click(2, 5)
+        Assert.StartsWith("V00020003 버전 변환에 실패했습니다.", shown)
         Assert.Empty(Query("SELECT p_etc1 FROM cpm.proupdate WHERE p_etc1 = 'V00020003'"))
     End Sub
 
