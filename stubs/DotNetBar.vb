@@ -7,7 +7,6 @@ Namespace DevComponents.DotNetBar
     End Enum
 
     Public Enum eColorSchemePart
-        None
         PanelBackground
         PanelBackground2
         PanelBorder
@@ -15,7 +14,6 @@ Namespace DevComponents.DotNetBar
     End Enum
 
     Public Enum eBorderType
-        None
         SingleLine
     End Enum
 

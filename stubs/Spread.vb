@@ -4,8 +4,6 @@
 Namespace FarPoint.Win
     Public Enum VisualStyles
         Auto
-        [On]
-        Off
     End Enum
 End Namespace
 
@@ -35,8 +33,6 @@ End Namespace
 Namespace FarPoint.Win.Spread
     Public Enum ScrollBarPolicy
         AsNeeded
-        Always
-        Never
     End Enum
 
     Public Enum DefaultSpreadSkins
@@ -51,14 +47,11 @@ Namespace FarPoint.Win.Spread
         General
         Left
         Center
-        Right
     End Enum
 
     Public Enum CellVerticalAlignment
         General
         Top
-        Center
-        Bottom
     End Enum
 
     Public Enum NonEmptyItemFlag

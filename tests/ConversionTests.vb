@@ -29,8 +29,7 @@ Public Class ConversionTests
             INSERT INTO clinic VALUES ('12345678', '테스트의원');
             INSERT INTO cpm.versionlist VALUES
                 ('V00010009', '001', '이전 버전', '2025-12-01 10:00:00', 'INSERT INTO conv_log (v) VALUES (''V00010009'')'),
-                ('V00020001', '001', '" & String.Join(" ", Enumerable.Repeat("진료비 계산 방식이 바뀝니다.", 12)) & "',
-                 '2026-01-02 03:04:05', 'INSERT INTO conv_log (v) VALUES (''V00020001'')'),
+                ('V00020001', '001', @note, '2026-01-02 03:04:05', 'INSERT INTO conv_log (v) VALUES (''V00020001'')'),
                 ('V00020002', '001', '적용된 버전', '2026-02-01 00:00:00', 'INSERT INTO conv_log (v) VALUES (''V00020002'')'),
                 ('V00020003', '001', '셋째', '2026-03-01 00:00:00',
                  'INSERT INTO conv_log (v) VALUES (''V00020003a''); INSERT INTO conv_log (v) VALUES (''V00020003b'')'),
@@ -38,7 +37,8 @@ Public Class ConversionTests
                 ('V00020005', '001', '변환 없음', '2026-03-03 00:00:00', '');
             INSERT INTO cpm.versionlist_test VALUES ('V00029999', '001', '시험', '2026-04-01 00:00:00', 'SELECT 1');
             INSERT INTO cpm.proupdate VALUES ('12345678', 'v00020002', '2026-02-03 04:05:06'),
-                ('12345678', 'v00020002', '2026-02-03 04:05:06'), ('99999999', 'V00020001', NOW());")
+                ('12345678', 'v00020002', '2026-02-03 04:05:06'), ('99999999', 'V00020001', NOW());",
+            New MySqlParameter("@note", String.Join(" ", Enumerable.Repeat("진료비 계산 방식이 바뀝니다.", 12))))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
