@@ -234,7 +234,7 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(value As Single)
                 sheet.Cells.Rows(index).Height = value
-                sheet.Changed(True)
+                If sheet.Owner IsNot Nothing Then sheet.Owner.Grid.Rows(index).Height = value
             End Set
         End Property
     End Class
