@@ -13,6 +13,7 @@ Public Class frmConversion
             myCon.Dispose()
         End If
         myCon = Nothing
+        If Not svCon Is Nothing Then svCon.Dispose()
         Me.Dispose()
     End Sub
 
