@@ -96,7 +96,7 @@ Public Class ConversionTests
     End Function
 
     <Fact>
-    Public Sub Job1_ListsVersionsFromV00020001_UnappliedOnesRedAndTicked()
+    Public Sub ListsVersionsFromV00020001_UnappliedOnesRedAndTicked()
         Open()
         Assert.Equal({"V00020001|True|True|2026-01-02 03:04:05|",
                       "V00020002|False|False|2026-02-01 00:00:00|2026-02-03 04:05:06",
@@ -106,7 +106,7 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub Job1_Setting0002_148_Y_ReadsTheTestTable()
+    Public Sub Setting0002_148_Y_ReadsTheTestTable()
         MySqlHelper.ExecuteNonQuery(LocalDB, "INSERT INTO client_setup VALUES ('0002', '148', 'Yes')")
         Open()
         Assert.Equal({"V00029999|True|True|2026-04-01 00:00:00|"}, Listed())
@@ -121,7 +121,7 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub Job1_UnreachableServer_SaysSoAndCloses()
+    Public Sub UnreachableServer_SaysSoAndCloses()
         Dim server = ConfigurationManager.AppSettings("ServerDB")
         SetServerDB(server.Replace("PORT=3108", "PORT=1"))
         Try
@@ -134,7 +134,7 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub Job2_ShowAllVersions_ListsTheOlderOnesUntilUnticked()
+    Public Sub ShowAllVersions_ListsTheOlderOnesUntilUnticked()
         Open()
         form.chkAll.Checked = True
         Assert.Equal({"V00010009", "V00020001", "V00020002", "V00020003"}, Listed(0))
@@ -143,7 +143,7 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub Job3_Refresh_ShowsNewVersionsOnce()
+    Public Sub Refresh_ShowsNewVersionsOnce()
         Open()
         MySqlHelper.ExecuteNonQuery(LocalDB, "INSERT INTO cpm.versionlist VALUES ('V00020006', '001', '새 버전', NOW(), 'SELECT 1')")
         form.btnSeek.PerformClick()
@@ -151,7 +151,7 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub Job4_Convert_RunsTheTickedVersionsInSheetOrderAndShowsThemApplied()
+    Public Sub Convert_RunsTheTickedVersionsInSheetOrderAndShowsThemApplied()
         Open()
         form.btnConversion.PerformClick()
         Assert.Equal({"V00020001", "V00020003a", "V00020003b"}, Query("SELECT v FROM conv_log ORDER BY n"))
@@ -159,7 +159,7 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub Job4_NothingTicked_ConvertsNothing()
+    Public Sub NothingTicked_ConvertsNothing()
         Open()
         Click(-1, 0)
         form.btnConversion.PerformClick()
@@ -168,7 +168,7 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub Job5_ConvButton_ConvertsThatVersionAlone()
+    Public Sub ConvButton_ConvertsThatVersionAlone()
         Open()
         Click(2, 5)
         Assert.Equal("V00020003 버전으로 변환했습니다.", shown)
@@ -177,7 +177,7 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub Job5_FailedConversion_RecordsNothingAndSaysWhy()
+    Public Sub FailedConversion_RecordsNothingAndSaysWhy()
         MySqlHelper.ExecuteNonQuery(LocalDB, "UPDATE cpm.versionlist SET vl_conversion = 'INSERT INTO no_such_table VALUES (1)' WHERE vl_version = 'V00020003'")
         Open()
         Click(2, 5)
@@ -186,7 +186,7 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub Job6_HeaderClick_ClearsThenTicksEveryRow()
+    Public Sub HeaderClick_ClearsThenTicksEveryRow()
         Open()
         Click(-1, 0)
         Assert.Equal({"False", "False", "False"}, Listed(1))
@@ -195,7 +195,7 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub Job7_Menu_SetsTheDraggedBlockElseTheActiveRow()
+    Public Sub Menu_SetsTheDraggedBlockElseTheActiveRow()
         Open()
         Drag(MouseButtons.Left, 0, 0, 1, 0)
         Click(1, 1, MouseButtons.Right)
@@ -208,7 +208,7 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub Job8_Exit_ClosesTheFormAndTheLocalConnection()
+    Public Sub Exit_ClosesTheFormAndTheLocalConnection()
         Open()
         Dim con = myCon
         form.btnExit.PerformClick()
