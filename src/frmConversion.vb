@@ -124,8 +124,7 @@ Public Class frmConversion
 
                 ' Heights are set only after all cells are filled, because the Note column wraps
                 ' across several lines.
-                Dim rowCount = .RowCount - 1
-                For i As Integer = 0 To rowCount
+                For i As Integer = 0 To .RowCount - 1
                     .Rows(i).Height = .GetPreferredRowHeight(i)
                 Next
 
