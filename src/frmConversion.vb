@@ -37,8 +37,7 @@ Public Class frmConversion
 
     Private Function Get_ConversionDic() As Dictionary(Of String, String)
         Dim rtnDic As New Dictionary(Of String, String)
-        Dim sql = ""
-        sql = " SELECT p_etc1, p_ymd FROM proupdate "
+        Dim sql = " SELECT p_etc1, p_ymd FROM proupdate "
         sql += " WHERE p_yoyangkiho = '" & MySqlHelper.EscapeString(WKSREC(1).Yoyangno & "") & "' "
         sql += " AND IFNULL(p_etc1, '') <> '' "
         sql += " ORDER BY p_etc1 DESC "
