@@ -103,8 +103,8 @@ Public Class frmConversion
                         versiondate = Format(CDate(versiondate), "yyyyMMddHHmmss")
                     End If
 
-                    Dim tmpDate As String = Nothing
-                    If Not curDic.TryGetValue(version, tmpDate) Then
+                    Dim conversionDate As String = Nothing
+                    If Not curDic.TryGetValue(version, conversionDate) Then
                         ' A version with no applied record at this clinic is painted red and
                         ' pre-ticked, and its conversion time stays Nothing, so that cell is left
                         ' blank.
@@ -117,7 +117,7 @@ Public Class frmConversion
                     ' splits it as 4-2-2 2:2:2 digits. If vl_date was not a date, Val keeps only
                     ' its leading digits.
                     .Cells(r, .Columns("Date").Index).Value = Format(Val(versiondate), "0000-00-00 00:00:00")
-                    .Cells(r, .Columns("변환일시").Index).Value = tmpDate
+                    .Cells(r, .Columns("변환일시").Index).Value = conversionDate
                     r += 1
                 Next
 
